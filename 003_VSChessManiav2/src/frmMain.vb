@@ -221,38 +221,38 @@ Public Class frmMain
         ' king, knight, pawn, queen, rook. Every piece set must keep its images in that order. Any
         ' other type falls through and returns 0.
         Select Case Piece.Type
-            Case enPieceType.PCBishop
+            Case enPieceType.PTBishop
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 0
                 Else
                     Return 6
                 End If
-            Case enPieceType.PCKing
+            Case enPieceType.PTKing
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 1
                 Else
                     Return 7
                 End If
-            Case enPieceType.PCKnight
+            Case enPieceType.PTKnight
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 2
                 Else
                     Return 8
                 End If
-            Case enPieceType.PCPawn
+            Case enPieceType.PTPawn
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 3
                 Else
                     Return 9
                 End If
 
-            Case enPieceType.PCQueen
+            Case enPieceType.PTCounselor
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 4
                 Else
                     Return 10
                 End If
-            Case enPieceType.PCRook
+            Case enPieceType.PTRook
                 If Piece.Color = enPieceColor.PCBlack Then
                     Return 5
                 Else
@@ -397,7 +397,7 @@ Public Class frmMain
 
     Private Sub BoardEngine_PawnPromoted(ByVal PieceColor As String) Handles BoardEngine.PawnPromoted
 
-        BoardEngine.PromotePawn(enPieceType.PCKing)
+        BoardEngine.PromotePawn(enPieceType.PTCounselor)
 
         Try
             My.Computer.Audio.Stop()
@@ -679,7 +679,7 @@ Public Class frmMain
         IsNetworkGame = True
         IsNetworkClient = True
 
-        Dim frm As New frmIPlist
+        Dim frm As New frmLANJoin
         frm.ShowDialog()
 
         ' For a String, comparing with Nothing treats Nothing as "", so an empty address is
