@@ -81,7 +81,7 @@ Public Class frmMain
 
 
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_1.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_1.png")
 
         Catch ex As System.IO.IOException
             MsgBox("File Read Error Please Check the Installation Guide for the Required Files" & ControlChars.NewLine & _
@@ -284,7 +284,7 @@ Public Class frmMain
             For j As Integer = 0 To 7
                 Log.Write("Render() :: In the For with i:: " & i & " and j :: " & j)
                 If mousepos.Y = i And mousepos.X = j Then
-                    B = New Bitmap(MyPath & "\Images\grey.bmp")
+                    B = New Bitmap(MyPath & "/images/grey.bmp")
                     B.MakeTransparent(Color.White)
                     R = New Rectangle(48 * i, 48 * j, 48, 48)
                     g.DrawImage(B, R, 0, 0, 48, 48, GraphicsUnit.Pixel)
@@ -304,7 +304,7 @@ Public Class frmMain
                     BoardEngine.ReadBoard(j, i).Color = BoardEngine.SelectedPiece.Color And _
                     j = BoardEngine.SelectedPiecePosition.X And _
                     i = BoardEngine.SelectedPiecePosition.Y Then
-                        B = New Bitmap(MyPath & "\images\selection.bmp")
+                        B = New Bitmap(MyPath & "/images/selection.bmp")
                         B.MakeTransparent(Color.White)
                         R = New Rectangle(48 * i, 48 * j, 48, 48)
                         g.DrawImage(B, R, 0, 0, 48, 48, GraphicsUnit.Pixel)
@@ -797,7 +797,7 @@ Public Class frmMain
 
     Private Sub mnubackground_default_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_default.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_blackwhite.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_blackwhite.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -806,7 +806,7 @@ Public Class frmMain
 
     Private Sub mnubackground_red_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_red.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_red.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_red.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -816,7 +816,7 @@ Public Class frmMain
 
     Private Sub mnubackground_metal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_metal.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_metal.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_metal.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -825,7 +825,7 @@ Public Class frmMain
 
     Private Sub mnubackground_pink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_pink.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_pink.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_pink.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -834,7 +834,7 @@ Public Class frmMain
 
     Private Sub mnubackground_green_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_green.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_green.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_green.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -843,7 +843,7 @@ Public Class frmMain
 
     Private Sub mnubackground_blue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_blue.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_blue.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_blue.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -852,7 +852,7 @@ Public Class frmMain
 
     Private Sub mnubackground_rainbow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubackground_rainbow.Click
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_rainbow.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_rainbow.png")
             Me.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -861,7 +861,7 @@ Public Class frmMain
 
     Private Sub mnuBoardBlack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBoardBlack.Click
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_4.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_4.png")
             PicMainBoard.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -870,7 +870,7 @@ Public Class frmMain
 
     Private Sub mnuBoardDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBoardDefault.Click
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_1.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_1.png")
             PicMainBoard.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -879,7 +879,7 @@ Public Class frmMain
 
     Private Sub mnuBoardGreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBoardGreen.Click
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_3.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_3.png")
             PicMainBoard.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -888,7 +888,7 @@ Public Class frmMain
 
     Private Sub mnuBoardRed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBoardRed.Click
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_2.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_2.png")
             PicMainBoard.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -897,7 +897,7 @@ Public Class frmMain
 
     Private Sub mnuGreenBrownie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGreenBrownie.Click
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_5.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_5.png")
             PicMainBoard.Refresh()
         Catch
             MsgBox("Some Error Occur During Loading of Background")
@@ -1066,13 +1066,13 @@ Public Class frmMain
         ' Each image is loaded in its own Try, so a missing board file still lets the background
         ' change, and the other way round.
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_1.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_1.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
 
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_blackwhite.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_blackwhite.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
@@ -1085,13 +1085,13 @@ Public Class frmMain
         CurrentPieceGraphics = "Maya"
 
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_5.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_5.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
 
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_metal.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_metal.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
@@ -1105,13 +1105,13 @@ Public Class frmMain
         CurrentPieceGraphics = "Daldatec"
         
         Try
-            Board_Bitmap = New Bitmap(MyPath & "\images\board_3.png")
+            Board_Bitmap = New Bitmap(MyPath & "/images/board_3.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
 
         Try
-            Me.BackgroundImage = New Bitmap(MyPath & "\images\ui_rainbow.png")
+            Me.BackgroundImage = New Bitmap(MyPath & "/images/ui_rainbow.png")
         Catch
             MsgBox("Some Error Occur During Loading of Background")
         End Try
