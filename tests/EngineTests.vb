@@ -1,6 +1,13 @@
 Imports VSChessEngine
 
+''' <summary>
+''' Board(X, Y): X is the row (white on 0 and 1), Y the column; both kings stand on column 3.
+''' </summary>
 Public Class EngineTests
+
+    Public Sub New()
+        TestSupport.MakeLogFolder()
+    End Sub
 
     Private Shared Function Play(ByVal engine As clsGameEngine, ByVal fromX As Integer, ByVal fromY As Integer, ByVal toX As Integer, ByVal toY As Integer) As Boolean
         Return engine.MakeMove(New clsPosition(fromX, fromY)) AndAlso engine.MakeMove(New clsPosition(toX, toY))
@@ -20,5 +27,84 @@ Public Class EngineTests
         Assert.False(Play(engine, 6, 4, 3, 4))
         Assert.Equal(enPieceType.PTPawn, engine.ReadBoard()(6, 4).Type)
         Assert.Equal(enPieceColor.PCBlack, engine.MoveOf)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesWrongSideBlockedPathOwnTargetAndExposedKing()
+        Dim engine As New clsGameEngine
+        Dim messages As New List(Of String)
+        AddHandler engine.InvalidMove, Sub(m) messages.Add(m)
+
+        Assert.False(engine.MakeMove(New clsPosition(6, 0)))
+        Assert.Equal("Attempt to capture Wrong Color Piece", messages.Last())
+        Assert.False(engine.MakeMove(New clsPosition(4, 4)))
+        Assert.Equal("No Piece Found at Given Location", messages.Last())
+
+        ' Bishop behind its own pawn.
+        Assert.False(Play(engine, 0, 2, 2, 4))
+        Assert.Equal("You cannot move your Piece there", messages.Last())
+        Assert.True(engine.MakeMove(New clsPosition(0, 2)))
+
+        ' Knight onto its own pawn.
+        Assert.False(Play(engine, 0, 1, 1, 3))
+        Assert.Contains("Same Color Piece at other end", messages)
+        Assert.True(engine.MakeMove(New clsPosition(0, 1)))
+
+        ' A knight in front of the king, pinned by a black rook on the same column.
+        Dim board As clsPiece(,) = engine.ReadBoard()
+        board(1, 3).Type = enPieceType.PTKnight
+        board(4, 3).Color = enPieceColor.PCBlack
+        board(4, 3).Type = enPieceType.PTRook
+        Assert.False(Play(engine, 1, 3, 3, 2))
+        Assert.Contains("This move will make your King Checked", messages)
+        Assert.Equal(enPieceType.PTKnight, board(1, 3).Type)
+        Assert.Equal(enPieceColor.PCWhite, engine.MoveOf)
+    End Sub
+
+    <Fact>
+    Public Sub CaptureIsLoggedAndReported()
+        Dim engine As New clsGameEngine
+        Dim cut As New List(Of String)
+        AddHandler engine.PieceCut, Sub(p) cut.Add(p.Color.ToString & " " & p.Type.ToString)
+
+        Assert.True(Play(engine, 1, 5, 3, 5))
+        Assert.True(Play(engine, 6, 4, 4, 4))
+        Assert.True(Play(engine, 3, 5, 4, 4))
+
+        Assert.Equal("PCBlack PTPawn", cut.Single())
+        Assert.True(engine.CutLog(0).IsEqualTo(enPieceColor.PCBlack, enPieceType.PTPawn))
+        Assert.True(engine.CutLog(1).IsNull)
+        Assert.True(engine.ReadBoard()(4, 4).IsEqualTo(enPieceColor.PCWhite, enPieceType.PTPawn))
+        Assert.True(engine.ReadBoard()(3, 5).IsNull)
+    End Sub
+
+    <Fact>
+    Public Sub CheckEndsTheGameOnlyWhenNothingEscapes()
+        ' Fool's mate: f3, e5, g4, Qh4 mates White.
+        Dim engine As New clsGameEngine
+        Dim checkedKing As String = Nothing
+        Dim loser As enPieceColor = enPieceColor.PCNULL
+        AddHandler engine.KingChecked, Sub(c) checkedKing = c
+        AddHandler engine.GameEnd, Sub(l) loser = l
+        Assert.True(Play(engine, 1, 2, 2, 2))
+        Assert.True(Play(engine, 6, 3, 4, 3))
+        Assert.True(Play(engine, 1, 1, 3, 1))
+        Assert.True(Play(engine, 7, 4, 3, 0))
+        Assert.Equal("PCWhite", checkedKing)
+        Assert.Equal(enPieceColor.PCWhite, loser)
+
+        ' With g3 instead of g4 the same check can be blocked, so the game goes on.
+        engine = New clsGameEngine
+        checkedKing = Nothing
+        loser = enPieceColor.PCNULL
+        AddHandler engine.KingChecked, Sub(c) checkedKing = c
+        AddHandler engine.GameEnd, Sub(l) loser = l
+        Assert.True(Play(engine, 1, 2, 2, 2))
+        Assert.True(Play(engine, 6, 3, 4, 3))
+        Assert.True(Play(engine, 1, 4, 2, 4))
+        Assert.True(Play(engine, 7, 4, 3, 0))
+        Assert.Equal("PCWhite", checkedKing)
+        Assert.Equal(enPieceColor.PCNULL, loser)
+        Assert.True(Play(engine, 1, 1, 2, 1))
     End Sub
 End Class

@@ -576,7 +576,9 @@ Public Class clsGameEngine
                         For l = 0 To 7
                             newpos = New clsPosition(k, l)
 
-                            If CurrentPiece.Move_Validator(curpos, newpos) Then
+                            ' A square held by the loser's own piece is no escape: the path walkers
+                            ' accept any target, as IsValidMove refuses own-colour targets first.
+                            If CurrentPiece.Move_Validator(curpos, newpos) AndAlso tmpBoard(k, l).Color <> Loser Then
                                 ' curpos is reused for every target in the inner loop. The path
                                 ' walkers move their start position, so they get a fresh copy each
                                 ' time.

@@ -22,9 +22,6 @@ Module ModMain
         AppConfig = New RenraTo.clsXML()
         frmMsg = New frmMessage
         MyPath = System.Windows.Forms.Application.StartupPath
-        ' These links depend on BaseURL and must be set before MakeMeOnline or MakeMeOffline runs.
-        OnlineLink = ModMain.BaseURL & "makeonline.php"
-        OfflineLink = ModMain.BaseURL & "makeoffline.php"
         HTTPReferrer = "VS ChessMania V" & System.Windows.Forms.Application.ProductVersion & "( " & System.Environment.OSVersion.ToString() & _
                 " with .Net Version " & System.Environment.Version.ToString() & " )"
 
@@ -40,6 +37,12 @@ Module ModMain
                 Exit Sub
             End If
         End If
+
+        ' Settings/BaseURL, when present, points the game at another web portal.
+        If AppConfig.GetValue("Settings", "BaseURL") <> "FALSE" Then BaseURL = AppConfig.GetValue("Settings", "BaseURL")
+        ' These links depend on BaseURL and must be set before MakeMeOnline or MakeMeOffline runs.
+        OnlineLink = ModMain.BaseURL & "makeonline.php"
+        OfflineLink = ModMain.BaseURL & "makeoffline.php"
 
         ' Only the exact value "1" starts the update check. Errors reading the setting are
         ' ignored, and the game starts without a check.

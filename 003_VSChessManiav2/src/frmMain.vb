@@ -608,10 +608,10 @@ Public Class frmMain
 
         itx = data.Split("-")
 
-        ' The digit is the 1-based rank, so subtracting 1 gives the row X. The letter goes through
-        ' ConvertStringtoInt to give the column Y, the reverse of ToNotation.
+        ' The digit is the 1-based rank, so subtracting 1 gives the row X. ConvertStringtoInt counts
+        ' a as 0 while ToNotation writes h for column 0, so the column Y is 7 less that number.
         OldPos.X = CInt(Mid(itx(0), 2, 1)) - 1
-        OldPos.Y = ConvertStringtoInt(Mid(itx(0), 1, 1))
+        OldPos.Y = 7 - ConvertStringtoInt(Mid(itx(0), 1, 1))
 
         If BoardEngine.MakeMove(OldPos) Then
             PicMainBoard.Refresh()
@@ -619,7 +619,7 @@ Public Class frmMain
 
         NewPos = New clsPosition
         NewPos.X = CInt(Mid(itx(1), 2, 1)) - 1
-        NewPos.Y = ConvertStringtoInt(Mid(itx(1), 1, 1))
+        NewPos.Y = 7 - ConvertStringtoInt(Mid(itx(1), 1, 1))
 
         If BoardEngine.MakeMove(NewPos) Then
             PicMainBoard.Refresh()
@@ -630,14 +630,15 @@ Public Class frmMain
         Dim inputdata As String
 
         inputdata = NServer.GetInput()
-        DataRecieved(inputdata)
+        ' Raised on the listener thread; the form is only touched from its own thread.
+        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), inputdata)
 
     End Sub
 
     Private Sub NClient_DataRecieve(ByVal Data As String) Handles NClient.DataRecieve
         Dim inputdata As String
         inputdata = NClient.GetInput()
-        DataRecieved(inputdata)
+        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), inputdata)
     End Sub
 
     Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
@@ -740,6 +741,7 @@ Public Class frmMain
         End If
     End Sub
     Private Sub NServer_ClientAccepted() Handles NServer.ClientAccepted
+        If InvokeRequired Then BeginInvoke(New MethodInvoker(AddressOf NServer_ClientAccepted)) : Return
         MakeMeOffline(PlayerWhite)
         ' Accepting a client lifts the block on the host's moves and hides the waiting message.
         RemoveMessageBox = True
