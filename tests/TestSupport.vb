@@ -1,4 +1,8 @@
+Imports System.Reflection
+
 Module TestSupport
+
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     ''' <summary>
     ''' clsLog writes to BaseDirectory + "DebugLog\"; under the test host BaseDirectory has no
@@ -7,4 +11,44 @@ Module TestSupport
     Public Sub MakeLogFolder()
         IO.Directory.CreateDirectory(AppDomain.CurrentDomain.BaseDirectory + "DebugLog")
     End Sub
+
+    Public Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+    End Function
+
+    ''' <summary>
+    ''' Sets a private field, or a WithEvents member (a property in VB), of an object.
+    ''' </summary>
+    Public Sub SetMember(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        Dim prop As PropertyInfo = target.GetType().GetProperty(name, Hidden)
+        If prop IsNot Nothing Then
+            prop.SetValue(target, value)
+        Else
+            target.GetType().GetField(name, Hidden).SetValue(target, value)
+        End If
+    End Sub
+
+    Public Function GetMember(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetProperty(name, Hidden).GetValue(target)
+    End Function
+
+    Public Sub CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
+        target.GetType().GetMethod(name, Hidden).Invoke(target, args)
+    End Sub
+
+    ''' <summary>
+    ''' Pumps this thread's window messages until the condition holds or five seconds pass.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(5)
+        Do Until condition()
+            If DateTime.Now > deadline Then Return False
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
 End Module

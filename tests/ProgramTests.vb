@@ -1,0 +1,105 @@
+Imports VSChessEngine
+Imports VSChessManiav2
+
+''' <summary>
+''' The main window, loaded as ModMain.Main starts it; these need a display (xvfb-run).
+''' </summary>
+Public Class ProgramTests
+
+    Private ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly ConfigFile As String = IO.Path.Combine(Folder, "config.xml")
+
+    Public Sub New()
+        TestSupport.MakeLogFolder()
+    End Sub
+
+    ''' <summary>
+    ''' Settings as Main makes them, with a short silent wav for the three sounds.
+    ''' </summary>
+    Private Function StartBoard() As frmMain
+        Dim wav As String = IO.Path.Combine(Folder, "silence.wav")
+        Dim header() As Byte = System.Text.Encoding.ASCII.GetBytes("RIFF----WAVEfmt ")
+        Using writer As New IO.BinaryWriter(IO.File.Create(wav))
+            writer.Write(header)
+            writer.Write(16) : writer.Write(CShort(1)) : writer.Write(CShort(1)) : writer.Write(8000) : writer.Write(8000)
+            writer.Write(CShort(1)) : writer.Write(CShort(8)) : writer.Write(System.Text.Encoding.ASCII.GetBytes("data"))
+            writer.Write(400) : writer.Write(Enumerable.Repeat(CByte(128), 400).ToArray())
+        End Using
+        ModMain.MyPath = Folder
+        ModMain.frmMsg = New frmMessage
+        ModMain.AppConfig = New RenraTo.clsXML With {.ConfigurationFile = ConfigFile, .ErrorModeSilent = True}
+        If Not IO.File.Exists(ConfigFile) Then ModMain.AppConfig.CreateBlankConfigurationFile()
+        For Each sound As String In {"MoveCommitted", "PawnPromotion", "PawnCut"}
+            ModMain.AppConfig.SetValue("Sound", sound, wav)
+        Next
+        Dim board As New frmMain
+        Assert.NotEqual(IntPtr.Zero, board.Handle)
+        CallPrivate(board, "frmMain_Load", Nothing, EventArgs.Empty)
+        Return board
+    End Function
+
+    Private Shared Function EngineOf(ByVal board As frmMain) As clsGameEngine
+        Return CType(GetMember(board, "BoardEngine"), clsGameEngine)
+    End Function
+
+    <Fact>
+    Public Sub PawnOnTheLastRowBecomesACounselor()
+        Dim board As frmMain = StartBoard()
+        Dim engine As clsGameEngine = EngineOf(board)
+        engine.ReadBoard()(7, 0).CopyAs(New clsPiece)
+        engine.ReadBoard()(6, 0).Color = enPieceColor.PCWhite
+
+        Assert.True(engine.MakeMove(New clsPosition(6, 0)) AndAlso engine.MakeMove(New clsPosition(7, 0)))
+
+        Assert.True(engine.ReadBoard()(7, 0).IsEqualTo(enPieceColor.PCWhite, enPieceType.PTCounselor))
+        Assert.Equal("h7-h8", board.lstMove.Items(0).Text)
+    End Sub
+
+    <Fact>
+    Public Sub OpacityIsKeptInTheSettingsFile()
+        IO.File.Delete(ConfigFile)
+        Dim first As frmMain = StartBoard()
+        Assert.Equal(0.75, first.Opacity, 2)
+        first.Opacity = 0.45
+        CallPrivate(first, "SaveSettings")
+
+        Assert.Equal(0.45, StartBoard().Opacity, 2)
+    End Sub
+
+    <Fact>
+    Public Sub MovesCrossTheLanConnectionBothWays()
+        Dim host As frmMain = StartBoard()
+        Dim guest As frmMain = StartBoard()
+        Dim server As New RenraTo.clsServer With {.Port = FreePort()}
+        Dim accepted As New Threading.ManualResetEventSlim
+        AddHandler server.ClientAccepted, Sub() accepted.Set()
+        Assert.True(server.StartServer())
+
+        Dim client As New RenraTo.clsClient With {.IPAddr = Net.IPAddress.Loopback, .Port = server.Port}
+        SetMember(guest, "IsNetworkGame", True)
+        SetMember(guest, "IsNetworkClient", True)
+        SetMember(guest, "NClient", client)
+        Assert.True(client.StartClient())
+        Assert.True(accepted.Wait(5000))
+        ' Handed over once the client is in: the window's own ClientAccepted would call the portal.
+        SetMember(host, "IsNetworkGame", True)
+        SetMember(host, "NServer", server)
+
+        Dim hostEngine As clsGameEngine = EngineOf(host)
+        Dim guestEngine As clsGameEngine = EngineOf(guest)
+        Assert.True(hostEngine.MakeMove(New clsPosition(1, 4)) AndAlso hostEngine.MakeMove(New clsPosition(3, 4)))
+        Assert.True(WaitFor(Function() guestEngine.ReadBoard()(3, 4).IsEqualTo(enPieceColor.PCWhite, enPieceType.PTPawn)))
+        Assert.True(guestEngine.ReadBoard()(1, 4).IsNull)
+        ' The guest echoes the replayed move, which the host refuses; wait for it before moving.
+        Assert.True(WaitFor(Function() server.GetInput() = "0|d2-d4"))
+
+        Assert.True(guestEngine.MakeMove(New clsPosition(6, 3)) AndAlso guestEngine.MakeMove(New clsPosition(4, 3)))
+        Assert.True(WaitFor(Function() hostEngine.ReadBoard()(4, 3).IsEqualTo(enPieceColor.PCBlack, enPieceType.PTPawn)))
+        Assert.True(hostEngine.ReadBoard()(6, 3).IsNull)
+        Assert.Equal(enPieceColor.PCWhite, hostEngine.MoveOf)
+        Assert.Equal("e7-e5", host.lstMove.Items(0).SubItems(1).Text)
+
+        client.CloseConnection()
+        server.CloseConnection()
+    End Sub
+End Class
