@@ -534,7 +534,12 @@ Public Class frmMain
         EndApplication()
     End Sub
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMirolia.Click
-        System.Diagnostics.Process.Start("http://www.chessmaker.example")
+        ' Mono's shell execute does not hand a link on to the desktop, so on Linux xdg-open is named.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", "http://www.chessmaker.example")
+        Else
+            System.Diagnostics.Process.Start("http://www.chessmaker.example")
+        End If
     End Sub
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
         Dim frm As New frmAbout
