@@ -78,33 +78,31 @@ Public Class EngineTests
         Assert.True(engine.ReadBoard()(3, 5).IsNull)
     End Sub
 
+    ''' <summary>
+    ''' f3, e5, then White's given move, then Qh4 checks White; events records checks and game ends.
+    ''' </summary>
+    Private Shared Function QueenCheckAfter(ByVal fromX As Integer, ByVal fromY As Integer, ByVal toX As Integer, ByVal toY As Integer, ByVal events As List(Of String)) As clsGameEngine
+        Dim engine As New clsGameEngine
+        AddHandler engine.KingChecked, Sub(c) events.Add("check " & c)
+        AddHandler engine.GameEnd, Sub(l) events.Add("end " & l.ToString)
+        Assert.True(Play(engine, 1, 2, 2, 2))
+        Assert.True(Play(engine, 6, 3, 4, 3))
+        Assert.True(Play(engine, fromX, fromY, toX, toY))
+        Assert.True(Play(engine, 7, 4, 3, 0))
+        Return engine
+    End Function
+
     <Fact>
     Public Sub CheckEndsTheGameOnlyWhenNothingEscapes()
-        ' Fool's mate: f3, e5, g4, Qh4 mates White.
-        Dim engine As New clsGameEngine
-        Dim checkedKing As String = Nothing
-        Dim loser As enPieceColor = enPieceColor.PCNULL
-        AddHandler engine.KingChecked, Sub(c) checkedKing = c
-        AddHandler engine.GameEnd, Sub(l) loser = l
-        Assert.True(Play(engine, 1, 2, 2, 2))
-        Assert.True(Play(engine, 6, 3, 4, 3))
-        Assert.True(Play(engine, 1, 1, 3, 1))
-        Assert.True(Play(engine, 7, 4, 3, 0))
-        Assert.Equal("PCWhite", checkedKing)
-        Assert.Equal(enPieceColor.PCWhite, loser)
+        ' Fool's mate: after g4 nothing can block Qh4 or take the queen.
+        Dim events As New List(Of String)
+        QueenCheckAfter(1, 1, 3, 1, events)
+        Assert.Equal({"check PCWhite", "end PCWhite"}, events)
 
-        ' With g3 instead of g4 the same check can be blocked, so the game goes on.
-        engine = New clsGameEngine
-        checkedKing = Nothing
-        loser = enPieceColor.PCNULL
-        AddHandler engine.KingChecked, Sub(c) checkedKing = c
-        AddHandler engine.GameEnd, Sub(l) loser = l
-        Assert.True(Play(engine, 1, 2, 2, 2))
-        Assert.True(Play(engine, 6, 3, 4, 3))
-        Assert.True(Play(engine, 1, 4, 2, 4))
-        Assert.True(Play(engine, 7, 4, 3, 0))
-        Assert.Equal("PCWhite", checkedKing)
-        Assert.Equal(enPieceColor.PCNULL, loser)
+        ' After d3 instead, g3 still blocks the same check, so the game goes on.
+        events.Clear()
+        Dim engine As clsGameEngine = QueenCheckAfter(1, 4, 2, 4, events)
+        Assert.Equal({"check PCWhite"}, events)
         Assert.True(Play(engine, 1, 1, 2, 1))
     End Sub
 End Class

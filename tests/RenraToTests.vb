@@ -7,8 +7,7 @@ Public Class RenraToTests
     End Sub
 
     Private Shared Function TempFile(ByVal name As String) As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "vschess-" & Guid.NewGuid().ToString("N") & "-" & name)
-        Return path
+        Return IO.Path.Combine(IO.Path.GetTempPath(), "vschess-" & Guid.NewGuid().ToString("N") & "-" & name)
     End Function
 
     <Fact>

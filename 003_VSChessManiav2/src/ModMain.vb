@@ -39,7 +39,8 @@ Module ModMain
         End If
 
         ' Settings/BaseURL, when present, points the game at another web portal.
-        If AppConfig.GetValue("Settings", "BaseURL") <> "FALSE" Then BaseURL = AppConfig.GetValue("Settings", "BaseURL")
+        Dim ConfiguredURL As String = AppConfig.GetValue("Settings", "BaseURL")
+        If ConfiguredURL <> "FALSE" Then BaseURL = ConfiguredURL
         ' These links depend on BaseURL and must be set before MakeMeOnline or MakeMeOffline runs.
         OnlineLink = ModMain.BaseURL & "makeonline.php"
         OfflineLink = ModMain.BaseURL & "makeoffline.php"

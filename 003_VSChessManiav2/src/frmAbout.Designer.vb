@@ -41,7 +41,6 @@ Private Sub InitializeComponent()
         '
         'btnOk
         '
-        Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnOk.Location = New System.Drawing.Point(184, 80)
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Size = New System.Drawing.Size(88, 24)
