@@ -66,11 +66,17 @@ Public Class EngineTests
         Dim engine As New clsGameEngine
         Dim cut As New List(Of String)
         AddHandler engine.PieceCut, Sub(p) cut.Add(p.Color.ToString & " " & p.Type.ToString)
+        Dim order As New List(Of String)
+        AddHandler engine.MoveCommited, Sub(m) order.Add("move")
+        AddHandler engine.PieceCut, Sub(p) order.Add("cut")
 
         Assert.True(Play(engine, 1, 5, 3, 5))
         Assert.True(Play(engine, 6, 4, 4, 4))
+        order.Clear()
         Assert.True(Play(engine, 3, 5, 4, 4))
 
+        ' The capture is reported after the move, so its sound is not cut off by the move's.
+        Assert.Equal({"move", "cut"}, order)
         Assert.Equal("PCBlack PTPawn", cut.Single())
         Assert.True(engine.CutLog(0).IsEqualTo(enPieceColor.PCBlack, enPieceType.PTPawn))
         Assert.True(engine.CutLog(1).IsNull)

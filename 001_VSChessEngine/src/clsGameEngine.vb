@@ -448,11 +448,13 @@ Public Class clsGameEngine
 
     ''' <summary>
     ''' Order matters: record any captured piece before the target is overwritten, copy the mover
-    ''' in, flip the turn, report the move, blank the origin, then clear the selection.
+    ''' in, flip the turn, report the move, then report the capture (so its sound comes last, as the
+    ''' promotion's does), blank the origin, then clear the selection.
     ''' </summary>
     Private Function CommitMove(ByVal pos As clsPosition) As Boolean
 
 
+        Dim cut As clsPiece = Nothing
         If Not Board(pos.X, pos.Y).IsNull Then
             Dim k As Integer
             ' Captures fill the first empty slot. If all 32 slots are taken, the capture is not
@@ -461,7 +463,7 @@ Public Class clsGameEngine
                 If CutPiece(k).IsNull Then
                     CutPiece(k).Color = Board(pos.X, pos.Y).Color
                     CutPiece(k).Type = Board(pos.X, pos.Y).Type
-                    RaiseEvent PieceCut(CutPiece(k))
+                    cut = CutPiece(k)
                     Exit For
                 End If
             Next
@@ -477,6 +479,7 @@ Public Class clsGameEngine
         ' column 3 to row 3 column 3 gives "13-33".
         Dim tmpMove As String = SelectedPiecePosition.X.ToString & SelectedPiecePosition.Y.ToString & "-" & pos.X.ToString & pos.Y.ToString
         RaiseEvent MoveCommited(tmpMove)
+        If cut IsNot Nothing Then RaiseEvent PieceCut(cut)
 
         Dim tmpPiece As New clsPiece       ' Delete old && blanck 
 
