@@ -62,6 +62,44 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub CastlingNeedsAClearSafePathAndUnmovedPiecesAndBringsTheRook()
+        Dim engine As New clsGameEngine
+        Dim board As clsPiece(,) = engine.ReadBoard()
+
+        ' The counselor stands between king and rook; two rows forward is no castling either.
+        Assert.False(Play(engine, 0, 3, 0, 5))
+        Assert.True(engine.MakeMove(New clsPosition(0, 3)))
+        board(1, 3).CopyAs(New clsPiece)
+        Assert.False(Play(engine, 0, 3, 2, 3))
+        Assert.True(engine.MakeMove(New clsPosition(0, 3)))
+
+        ' A black rook on column 2 attacks the square the king would pass.
+        board(0, 1).CopyAs(New clsPiece)
+        board(0, 2).CopyAs(New clsPiece)
+        board(1, 2).CopyAs(New clsPiece)
+        board(4, 2).Color = enPieceColor.PCBlack
+        board(4, 2).Type = enPieceType.PTRook
+        Assert.False(Play(engine, 0, 3, 0, 1))
+        Assert.True(engine.MakeMove(New clsPosition(0, 3)))
+
+        board(4, 2).CopyAs(New clsPiece)
+        Assert.True(Play(engine, 0, 3, 0, 1))
+        Assert.True(board(0, 1).IsEqualTo(enPieceColor.PCWhite, enPieceType.PTKing))
+        Assert.True(board(0, 2).IsEqualTo(enPieceColor.PCWhite, enPieceType.PTRook))
+        Assert.True(board(0, 0).IsNull)
+
+        ' Black's rook goes out and back; its king may no longer castle on that side.
+        board(7, 4).CopyAs(New clsPiece)
+        board(7, 5).CopyAs(New clsPiece)
+        board(7, 6).CopyAs(New clsPiece)
+        Assert.True(Play(engine, 7, 7, 7, 6))
+        Assert.True(Play(engine, 1, 0, 2, 0))
+        Assert.True(Play(engine, 7, 6, 7, 7))
+        Assert.True(Play(engine, 2, 0, 3, 0))
+        Assert.False(Play(engine, 7, 3, 7, 5))
+    End Sub
+
+    <Fact>
     Public Sub CaptureIsLoggedAndReported()
         Dim engine As New clsGameEngine
         Dim cut As New List(Of String)

@@ -471,6 +471,12 @@ Public Class clsGameEngine
 
         Log.Write("In the CommitMove ")
         Board(pos.X, pos.Y).CopyAs(ReadPieceonBoard(SelectedPiecePosition))
+        ' A king two columns over has castled: the rook from that side's corner takes the square
+        ' the king passed.
+        If Board(pos.X, pos.Y).Type = enPieceType.PTKing And Abs(pos.Y - SelectedPiecePosition.Y) = 2 Then
+            Board(pos.X, (pos.Y + SelectedPiecePosition.Y) \ 2).CopyAs(Board(pos.X, If(pos.Y > SelectedPiecePosition.Y, 7, 0)))
+            Board(pos.X, If(pos.Y > SelectedPiecePosition.Y, 7, 0)).CopyAs(New clsPiece)
+        End If
 
         ' Need to Change the Move Number here coz first move will be white then black then white back Forth move
 
@@ -611,7 +617,7 @@ Public Class clsGameEngine
 
                                         Log.Write("currentpos.X : " & curpos.X & "== currentpos.Y" & curpos.Y)
                                         Log.Write("Player At Position : " & CType(CurrentPiece.Type, Integer) & "== color" & CType(CurrentPiece.Color, Integer))
-                                        Log.DoLogging = False
+                                        Log.DoLogging = t_Logging
 
                                         checkmate = True
                                     Else
@@ -878,15 +884,25 @@ Public Class clsGameEngine
             ' not checking CastZing Right here as it mate cause problem or may not
         ElseIf NewPos.X = CurPos.X And (NewPos.Y = CurPos.Y + 2 Or NewPos.Y = (CurPos.Y - 2)) Then
             ' Here the Check will for CastZing Rock Right (King Get Castzing Right Only at the Start of the Game)
-            ' while any piece is between this dont cast either (Check is still left)
+            ' Neither the king nor that side's rook may have moved, no piece may stand between
+            ' them, and the king may not be in check or pass an attacked square (IsValidMove tests
+            ' the square it lands on). CommitMove brings the rook over.
+            Dim KingColor As enPieceColor = tmpBoard(CurPos.X, CurPos.Y).Color
+            Dim RookPos As New clsPosition(CurPos.X, If(NewPos.Y > CurPos.Y, 7, 0))
 
-            If SelectedPiece.Color = enPieceColor.PCBlack Then
-                If IsBKingmoved = False Then Return True Else Return False
-            ElseIf SelectedPiece.Color = enPieceColor.PCWhite Then
-                If IsWKingmoved = False Then Return True Else Return False
+            If KingColor = enPieceColor.PCBlack Then
+                If IsBKingmoved Or If(RookPos.Y = 0, IsBRook1Moved, IsBRook2Moved) Then Return False
+            ElseIf KingColor = enPieceColor.PCWhite Then
+                If IsWKingmoved Or If(RookPos.Y = 0, IsWRook1Moved, IsWRook2Moved) Then Return False
             Else
                 Return False
             End If
+
+            If Not Rook_Movecheck(RookPos, New clsPosition(CurPos), tmpBoard) Then Return False
+            If IsKingCheck(tmpBoard, KingColor) Then Return False
+            tmpBoard(CurPos.X, (CurPos.Y + NewPos.Y) \ 2).CopyAs(tmpBoard(CurPos.X, CurPos.Y))
+            tmpBoard(CurPos.X, CurPos.Y).CopyAs(New clsPiece)
+            Return Not IsKingCheck(tmpBoard, KingColor)
 
         Else
 
@@ -1062,6 +1078,14 @@ Public Class clsGameEngine
                     End If
                 End If
 
+
+                ' A move from or onto a rook's corner ends that rook's castling right.
+                For Each Corner As clsPosition In New clsPosition() {Me.SelectedPiecePosition, Pos}
+                    If Corner.X = 0 And Corner.Y = 0 Then IsWRook1Moved = True
+                    If Corner.X = 0 And Corner.Y = 7 Then IsWRook2Moved = True
+                    If Corner.X = 7 And Corner.Y = 0 Then IsBRook1Moved = True
+                    If Corner.X = 7 And Corner.Y = 7 Then IsBRook2Moved = True
+                Next
 
                 '''' First to reset the IsKing Cheched Flag ''
                 If (CurrentMove = enPieceColor.PCBlack) Then

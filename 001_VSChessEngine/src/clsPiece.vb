@@ -167,12 +167,12 @@ Public Class clsPiece
         End If
 
         'Check Castling
-        If (curPos.Y = newPos.Y) Then
-            ' Any move of exactly two along X on an unchanged Y passes here. Colour, rank and
-            ' other pieces are not checked.
-            If curPos.X + 2 = newPos.X Then
+        If (curPos.X = newPos.X) Then
+            ' Any move of exactly two along Y (the row) on an unchanged X passes here. Colour,
+            ' rank and other pieces are not checked.
+            If curPos.Y + 2 = newPos.Y Then
                 Return True
-            ElseIf newPos.X = curPos.X - 2 Then
+            ElseIf newPos.Y = curPos.Y - 2 Then
                 Return True
             End If
         End If
