@@ -21,6 +21,7 @@ Public Class RenraToTests
 
         Assert.Equal("FALSE", config.GetValue("Settings", "Port"))
         Assert.Equal(1, missing)
+        Assert.False(config.SetValue("Settings", "Port", "5000"))
         Assert.True(config.CreateBlankConfigurationFile())
         Assert.True(config.SetValue("Settings", "Port", "5000"))
         Assert.True(config.SetValue("GamePlay", "DefaultName", "O'Neil ""Kid"""))
@@ -41,8 +42,8 @@ Public Class RenraToTests
         Assert.False(config.SetValue("Display", "Opacity", "0.5"))
         Assert.Equal(2, errors.Count)
 
+        ' The file does not exist yet: the first value makes it.
         config.XMLFile = TempFile("settings.xml")
-        IO.File.WriteAllText(config.XMLFile, "<?xml version=""1.0""?><Configuration />")
         Assert.True(config.SetValue("Display", "Opacity", "0.5"))
         Assert.True(config.SetValue("Settings", "Port", "5000"))
         Assert.True(config.SetValue("Display", "Opacity", "0.9"))
@@ -85,15 +86,40 @@ Public Class RenraToTests
         Assert.True(accepted.Wait(5000))
 
         Dim data As String = Nothing
-        client.SendData("0|d2-d4")
+        Assert.True(client.SendData("0|d2-d4"))
         Assert.True(atServer.TryTake(data, 5000))
         Assert.Equal("0|d2-d4", data)
         Assert.Equal("0|d2-d4", server.GetInput())
-        server.SendData("0|d7-d5")
+        Assert.True(server.SendData("0|d7-d5"))
         Assert.True(atClient.TryTake(data, 5000))
         Assert.Equal("0|d7-d5", data)
 
+        ' The server closes: the client's listener ends, and the server can send no more.
+        server.CloseConnection()
+        Dim listener As Threading.Thread = CType(GetType(clsClient).GetField("myThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(client), Threading.Thread)
+        Assert.True(listener.Join(5000))
+        Assert.False(server.SendData("1|CLOSING"))
         client.CloseConnection()
+    End Sub
+
+    <Fact>
+    Public Sub ServerTakesClientsUpToItsLimit()
+        Dim server As New clsServer With {.Port = TestSupport.FreePort(), .MaxConnectionAllowed = 2}
+        Dim accepted As New Threading.SemaphoreSlim(0)
+        AddHandler server.ClientAccepted, Sub() accepted.Release()
+        Assert.True(server.StartServer())
+
+        Dim first As New clsClient With {.IPAddr = Net.IPAddress.Loopback, .Port = server.Port}
+        Assert.True(first.StartClient())
+        Assert.True(accepted.Wait(5000))
+        first.CloseConnection()
+
+        Dim second As New clsClient With {.IPAddr = Net.IPAddress.Loopback, .Port = server.Port}
+        Assert.True(second.StartClient())
+        Assert.True(accepted.Wait(5000))
+        ' That was the last one: when it leaves, the listener ends instead of accepting again.
+        second.CloseConnection()
+        Assert.False(accepted.Wait(500))
         server.CloseConnection()
     End Sub
 

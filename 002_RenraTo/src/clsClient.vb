@@ -71,8 +71,13 @@ Public Class clsClient
                 Exit While
             End Try
 
-            ' Read blocks until data arrives; 0 means the server closed its side.
-            i = ns.Read(bytes, 0, bytes.Length)  'if any data is send from server to client
+            ' Read blocks until data arrives; 0 means the server closed its side, and a socket
+            ' closed by CloseConnection or reset throws. Either way this thread ends.
+            Try
+                i = ns.Read(bytes, 0, bytes.Length)  'if any data is send from server to client
+            Catch ex As Exception
+                Exit While
+            End Try
 
             While (i <> 0)                       'if any data is send from server it reads in to byte array.
                 data = System.Text.Encoding.ASCII.GetString(bytes, 0, i) ' stored in data string for displaying
@@ -85,8 +90,13 @@ Public Class clsClient
 
                 ns.Flush()
 
-                i = ns.Read(bytes, 0, bytes.Length)
+                Try
+                    i = ns.Read(bytes, 0, bytes.Length)
+                Catch ex As Exception
+                    Exit While
+                End Try
             End While
+            Exit While
         End While
     End Sub
 
@@ -139,6 +149,7 @@ Public Class clsClient
         sw = New StreamWriter(Me.myclient.GetStream())   'stream pointer created to write data
         sw.Write(data)
         sw.Flush()
+        Return True
     End Function
 
     Sub CloseConnection()

@@ -102,11 +102,12 @@ Public Class clsServer
                 ' most recently accepted client.
                 mytcpclient = tcpServer.AcceptTcpClient      'server waits till anyclient request comes
                 totalclientserved += 1
-                If totalclientserved < Me.MaxConnectionAllowed Then
+                If totalclientserved >= Me.MaxConnectionAllowed Then
                     tcpServer.Stop()
                 End If
             Catch ex As Exception
-
+                ' The listener was stopped, after the last allowed client or by CloseConnection.
+                Exit Do
             End Try
 
 
@@ -116,8 +117,8 @@ Public Class clsServer
 
             Try
                 RaiseEvent ServerSetupMessage("Reciveing Data from Client", 11006)
-                ' Read blocks until data arrives and returns 0 when the client closes its side,
-                ' which ends the inner loop and returns to accepting.
+                ' Read blocks until data arrives and returns 0 when the client closes its side
+                ' (a read error does the same), which ends the inner loop and returns to accepting.
                 i = ns.Read(bytes, 0, bytes.Length)
             Catch ex As Exception
                 RaiseEvent ServerSetupError(ex.Message, 10004)
@@ -141,9 +142,12 @@ Public Class clsServer
                     i = ns.Read(bytes, 0, bytes.Length)
                 Catch ex As Exception
                     RaiseEvent ServerSetupError(ex.Message, 10004)
+                    i = 0
                 End Try
 
             Loop
+            ' The client has gone; its socket is released before the next accept.
+            mytcpclient.Close()
 
         Loop
     End Sub
@@ -207,8 +211,10 @@ Public Class clsServer
             sw = New StreamWriter(Me.mytcpclient.GetStream())   'stream pointer created to write data
             sw.Write(data)
             sw.Flush()
+            Return True
         Catch ex As Exception
-
+            ' No client, or the connection has dropped: the caller gets False.
+            Return False
         End Try
     End Function
 

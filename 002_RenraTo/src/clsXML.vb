@@ -122,7 +122,7 @@ Public Class clsXML
     Public Function SetValue(ByVal section As String, ByVal Key As String, _
                         ByVal value As String) As Boolean
         ' The file's existence is not checked here. A missing file surfaces as a load error
-        ' inside WriteXMLFile.
+        ' inside WriteXMLFile, which then returns False.
         If t_XMLFile = "" Then
             RaiseEvent FileNotFound()
             Return False
@@ -206,7 +206,7 @@ Public Class clsXML
     ''' with concat(). For example, ab'c"d becomes concat('ab', "'", 'c"d'). Nothing is treated
     ''' as ''.
     ''' </summary>
-    Private Function XPathLiteral(ByVal text As String) As String
+    Friend Shared Function XPathLiteral(ByVal text As String) As String
         If text Is Nothing Then text = ""
         If Not text.Contains("'") Then Return "'" + text + "'"
         If Not text.Contains("""") Then Return """" + text + """"
@@ -254,6 +254,7 @@ Public Class clsXML
             If ErrorModeSilent = False Then
                 MsgBox("Unable to open Configuration file.")
             End If
+            Return False
         End Try
         Dim xNode, n As XmlNode
         Dim nElement, kElement, valElement As XmlElement

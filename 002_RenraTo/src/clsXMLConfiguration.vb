@@ -68,7 +68,7 @@ Public Class clsXMLConfiguration
             ' External DTDs and entities are not resolved while loading.
             xmlDoc.XmlResolver = Nothing
             xmlDoc.Load(XMLFile)
-            xmlNode = xmlDoc.SelectSingleNode("//Configuration//Section[@name='" & section & "']" & "/Key[text()='" & Key & "']")
+            xmlNode = xmlDoc.SelectSingleNode("//Configuration//Section[@name=" & clsXML.XPathLiteral(section) & "]" & "/Key[text()=" & clsXML.XPathLiteral(Key) & "]")
             ' The value is whichever node directly follows the matching Key. With no match, the
             ' function returns Nothing, not "FALSE".
             If Not xmlNode Is Nothing AndAlso Not xmlNode.NextSibling Is Nothing Then
@@ -92,8 +92,10 @@ Public Class clsXMLConfiguration
         xmlDocNow.InsertBefore(xmlDeclarationNow, xmlDocNow.DocumentElement)
         xmlDocNow.InsertAfter(xmlCommentNow, xmlDeclarationNow)
         xmlDocNow.InsertAfter(xmlElementRootNow, xmlCommentNow)
-        ' The file is rebuilt from scratch, one Key/Value pair per Section. A missing or
-        ' unreadable file is not caught here, so the exception reaches the caller of SetValue.
+        ' The file is rebuilt from scratch, one Key/Value pair per Section. A missing file is
+        ' first written as this empty document; an unreadable one is not caught here, so the
+        ' exception reaches the caller of SetValue.
+        If Not IO.File.Exists(XMLFile) Then xmlDocNow.Save(XMLFile)
         Dim xmlTxtReader As New XmlTextReader(XMLFile)
         xmlTxtReader.XmlResolver = Nothing
         Dim MatchFound As Boolean
@@ -112,13 +114,12 @@ Public Class clsXMLConfiguration
             If xmlTxtReader.Name = "Section" AndAlso xmlTxtReader.NodeType = XmlNodeType.Element Then
                 SectionCount = SectionCount + 1
                 ' SectionCount is raised before use, so it gives the 1-based XPath position. The
-                ' reader counts Section elements at any depth, while this selects only those
-                ' directly under Configuration.
-                xmlNodePrev = xmlDocPrev.SelectSingleNode("/Configuration/Section[" & SectionCount & "]") 'select the related node from the file
+                ' reader counts Section elements at any depth, and so does this selection.
+                xmlNodePrev = xmlDocPrev.SelectSingleNode("(//Section)[" & SectionCount & "]") 'select the related node from the file
                 ' A section matches only when both its name attribute and its first child's text
                 ' equal the arguments; every matching section gets the new value, not just the
                 ' first.
-                If xmlNodePrev.SelectSingleNode("@name").InnerText = section AndAlso xmlNodePrev.FirstChild.InnerText = Key Then
+                If CType(xmlNodePrev, XmlElement).GetAttribute("name") = section AndAlso xmlNodePrev.FirstChild.InnerText = Key Then
                     xmlElementValueNow.InnerText = value
                     xmlElementKeyNow.InnerText = xmlNodePrev.FirstChild.InnerText
                     MatchFound = True
@@ -128,7 +129,7 @@ Public Class clsXMLConfiguration
                     xmlElementValueNow.InnerText = xmlNodePrev.LastChild.InnerText
                     xmlElementKeyNow.InnerText = xmlNodePrev.FirstChild.InnerText
                 End If
-                xmlAttributeSectionNow.Value = xmlNodePrev.SelectSingleNode("@name").InnerText
+                xmlAttributeSectionNow.Value = CType(xmlNodePrev, XmlElement).GetAttribute("name")
                 xmlElementSectionNow.AppendChild(xmlElementKeyNow)
                 xmlElementSectionNow.AppendChild(xmlElementValueNow)
                 xmlElementSectionNow.SetAttributeNode(xmlAttributeSectionNow)
