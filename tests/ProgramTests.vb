@@ -75,7 +75,15 @@ Public Class ProgramTests
         AddHandler server.ClientAccepted, Sub() accepted.Set()
         Assert.True(server.StartServer())
 
-        Dim client As New RenraTo.clsClient With {.IPAddr = Net.IPAddress.Loopback, .Port = server.Port}
+        ' The guest's address and port as the join dialog gives them.
+        Dim join As New frmLANJoin
+        join.ntxtIP1.Value = 127
+        join.ntxtIP2.Value = 0
+        join.nTxtIP3.Value = 0
+        join.ntxtIP4.Value = 1
+        join.ntxtPort.Value = server.Port
+        CallPrivate(join, "btnAccept_Click", Nothing, EventArgs.Empty)
+        Dim client As New RenraTo.clsClient With {.IPAddr = Net.IPAddress.Parse(join.IPAddr), .Port = join.IPPort}
         SetMember(guest, "IsNetworkGame", True)
         SetMember(guest, "IsNetworkClient", True)
         SetMember(guest, "NClient", client)
@@ -101,5 +109,63 @@ Public Class ProgramTests
 
         client.CloseConnection()
         server.CloseConnection()
+    End Sub
+
+    <Fact>
+    Public Sub LanHostThatIsCancelledOrCannotListenLeavesALocalGame()
+        Dim board As frmMain = StartBoard()
+        Using AnswerDialogs(Of frmLanHost)(Sub(dialog) dialog.btnCancel.PerformClick())
+            CallPrivate(board, "mnuFile_LANHost_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.False(CBool(GetMember(board, "IsNetworkGame")))
+
+        ' A port that the dialog can hold (up to 32000) and that is taken already.
+        Dim busy As Net.Sockets.TcpListener
+        Dim busyPort As Integer = 30999
+        Do
+            busyPort += 1
+            busy = New Net.Sockets.TcpListener(Net.IPAddress.Any, busyPort)
+            Try
+                busy.Start()
+                Exit Do
+            Catch ex As Net.Sockets.SocketException
+            End Try
+        Loop
+        Using AnswerDialogs(Of frmLanHost)(Sub(dialog)
+                                               dialog.chkServerCustomPort.Checked = True
+                                               dialog.txtPort.Value = busyPort
+                                               dialog.btnHost.PerformClick()
+                                           End Sub)
+            CallPrivate(board, "mnuFile_LANHost_Click", Nothing, EventArgs.Empty)
+        End Using
+        busy.Stop()
+        Assert.False(CBool(GetMember(board, "IsNetworkGame")))
+        Assert.True(board.mnuFile_LANHost.Enabled)
+
+        ' A custom port box whose text the user cleared still gives its value.
+        Dim host As New frmLanHost
+        host.chkServerCustomPort.Checked = True
+        host.txtPort.Controls.OfType(Of Windows.Forms.TextBox)().Single().Text = ""
+        CallPrivate(host, "btnHost_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(1000, host.Port)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsAreSavedAndKeepTheOtherSettingsWhenNoPortIsStored()
+        IO.File.Delete(ConfigFile)
+        Dim board As frmMain = StartBoard()
+        Dim sound As String = ModMain.AppConfig.GetValue("Sound", "PawnCut")
+        ModMain.AppConfig.SetValue("GamePlay", "DefaultName", "Anand")
+
+        Using AnswerDialogs(Of frmOption)(Sub(dialog)
+                                              dialog.ntxtPort.Value = 5000
+                                              dialog.btnApply.PerformClick()
+                                          End Sub)
+            CallPrivate(board, "mnuOptions_Click", Nothing, EventArgs.Empty)
+        End Using
+
+        Assert.Equal("5000", ModMain.AppConfig.GetValue("Settings", "Port"))
+        Assert.Equal("Anand", ModMain.AppConfig.GetValue("GamePlay", "DefaultName"))
+        Assert.Equal(sound, ModMain.AppConfig.GetValue("Sound", "PawnCut"))
     End Sub
 End Class

@@ -32,12 +32,30 @@ Module TestSupport
     End Sub
 
     Public Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetProperty(name, Hidden).GetValue(target)
+        Dim prop As PropertyInfo = target.GetType().GetProperty(name, Hidden)
+        If prop IsNot Nothing Then Return prop.GetValue(target)
+        Return target.GetType().GetField(name, Hidden).GetValue(target)
     End Function
 
     Public Sub CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
         target.GetType().GetMethod(name, Hidden).Invoke(target, args)
     End Sub
+
+    ''' <summary>
+    ''' Until the timer is disposed, answers each modal dialog from inside its own loop: a T gets
+    ''' the answer, any other (an InputBox) is accepted as it stands.
+    ''' </summary>
+    Public Function AnswerDialogs(Of T As Windows.Forms.Form)(ByVal answer As Action(Of T)) As Windows.Forms.Timer
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
+                                       If Not (dialog.Modal AndAlso dialog.Visible) Then Continue For
+                                       If TypeOf dialog Is T Then answer(CType(dialog, T)) Else dialog.AcceptButton.PerformClick()
+                                   Next
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
 
     ''' <summary>
     ''' Pumps this thread's window messages until the condition holds or five seconds pass.

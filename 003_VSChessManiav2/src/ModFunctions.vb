@@ -61,7 +61,7 @@ Module ModFunctions
             ' Refreshes ChessVersion so the query carries the engine version.
             DeclareParameters()
             Dim weblink As String
-            weblink = OnlineLink & "?name=" & Name & "&chessversion=" & ChessVersion & "&port=" & AppConfig.GetValue("Settings", "Port")
+            weblink = OnlineLink & "?name=" & Uri.EscapeDataString(Name) & "&chessversion=" & ChessVersion & "&port=" & AppConfig.GetValue("Settings", "Port")
             requestMessage = CType(System.Net.HttpWebRequest.Create(weblink), System.Net.HttpWebRequest)
             requestMessage.UserAgent = HTTPReferrer
             responseMessage = CType(requestMessage.GetResponse(), System.Net.HttpWebResponse)
@@ -84,7 +84,7 @@ Module ModFunctions
         Try
             DeclareParameters()
             Dim weblink As String
-            weblink = OfflineLink & "?name=" & Name
+            weblink = OfflineLink & "?name=" & Uri.EscapeDataString(Name)
             Dim requestMessage As System.Net.HttpWebRequest
             requestMessage = CType(System.Net.HttpWebRequest.Create(weblink), System.Net.HttpWebRequest)
             requestMessage.UserAgent = HTTPReferrer

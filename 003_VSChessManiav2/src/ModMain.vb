@@ -110,17 +110,17 @@ Module ModMain
                 ' up to date.
                 If temp3(0) = temp4(0) Then
                     If temp3(1) = temp4(1) Then
-                        If temp3(2) >= temp4(2) Then
+                        If Val(temp3(2)) >= Val(temp4(2)) Then
                             VersionCheckReturn = 1
                         Else
                             VersionCheckReturn = -1
                         End If
-                    ElseIf temp3(1) > temp4(1) Then
+                    ElseIf Val(temp3(1)) > Val(temp4(1)) Then
                         VersionCheckReturn = 1
                     Else
                         VersionCheckReturn = -1
                     End If
-                ElseIf temp3(0) > temp4(0) Then
+                ElseIf Val(temp3(0)) > Val(temp4(0)) Then
                     VersionCheckReturn = 1
                 Else
                     VersionCheckReturn = -1

@@ -72,7 +72,7 @@ Private Sub InitializeComponent()
         '
         Me.ntxtIP2.Location = New System.Drawing.Point(189, 20)
         Me.ntxtIP2.Maximum = New Decimal(New Integer() {254, 0, 0, 0})
-        Me.ntxtIP2.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.ntxtIP2.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.ntxtIP2.Name = "ntxtIP2"
         Me.ntxtIP2.Size = New System.Drawing.Size(48, 20)
         Me.ntxtIP2.TabIndex = 3
@@ -82,7 +82,7 @@ Private Sub InitializeComponent()
         '
         Me.nTxtIP3.Location = New System.Drawing.Point(245, 20)
         Me.nTxtIP3.Maximum = New Decimal(New Integer() {254, 0, 0, 0})
-        Me.nTxtIP3.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.nTxtIP3.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.nTxtIP3.Name = "nTxtIP3"
         Me.nTxtIP3.Size = New System.Drawing.Size(48, 20)
         Me.nTxtIP3.TabIndex = 4

@@ -20,11 +20,11 @@ Public Class frmLanHost
     End Sub
 
     ''' <summary>
-    ''' The port box only holds 1000 to 32000, so its text always converts. When the custom port is
-    ''' unchecked, the disabled box's value, 1000 unless changed, is still returned.
+    ''' The port box's value is held to 1000 to 32000, even when its text is cleared. When the custom
+    ''' port is unchecked, the disabled box's value, 1000 unless changed, is still returned.
     ''' </summary>
     Private Sub btnHost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHost.Click
-        Port = CInt(txtPort.Text)
+        Port = CInt(txtPort.Value)
         DialogResult = DialogResult.OK
         Me.Hide()
 

@@ -83,7 +83,8 @@ Public Class frmMain
         Try
             Board_Bitmap = New Bitmap(MyPath & "/images/board_1.png")
 
-        Catch ex As System.IO.IOException
+        Catch ex As Exception When TypeOf ex Is System.IO.IOException OrElse TypeOf ex Is ArgumentException
+            ' A missing or unreadable image gives GDI+'s ArgumentException, not an IOException.
             MsgBox("File Read Error Please Check the Installation Guide for the Required Files" & ControlChars.NewLine & _
             ControlChars.NewLine & "Following Error has occur during the Game StartUp Process : " & ControlChars.NewLine & _
             ex.Message & ControlChars.NewLine & "--------------Closing Application-------------")
@@ -288,6 +289,7 @@ Public Class frmMain
                     B.MakeTransparent(Color.White)
                     R = New Rectangle(48 * i, 48 * j, 48, 48)
                     g.DrawImage(B, R, 0, 0, 48, 48, GraphicsUnit.Pixel)
+                    B.Dispose()
                     Log.Write("In the first if")
                 End If
                 If BoardEngine.ReadBoard(j, i).IsNull = False Then
@@ -308,11 +310,13 @@ Public Class frmMain
                         B.MakeTransparent(Color.White)
                         R = New Rectangle(48 * i, 48 * j, 48, 48)
                         g.DrawImage(B, R, 0, 0, 48, 48, GraphicsUnit.Pixel)
+                        B.Dispose()
                     End If
                     Log.Write("In the Out of Third if")
                     B = GetPieceBitMap(GetPieceId(BoardEngine.ReadBoard(j, i)))
                     R = New Rectangle(48 * i, 48 * j, 48, 48)
                     g.DrawImage(B, R, 0, 0, 48, 48, GraphicsUnit.Pixel)
+                    B.Dispose()
                 End If
             Next
         Next
@@ -466,6 +470,7 @@ Public Class frmMain
                     End If
                     i += 1
                 End If
+                B.Dispose()
             End If
 
         Next
@@ -931,6 +936,8 @@ Public Class frmMain
         Dim LocalPort As Integer
         If frm.DialogResult = Windows.Forms.DialogResult.OK Then
             LocalPort = frm.Port
+        Else
+            Exit Sub
         End If
 
         IsNetworkGame = True
@@ -947,6 +954,7 @@ Public Class frmMain
             DisableNetworkMenuButThis("LAN")
         Else
             EnableNetworkMenu()
+            IsNetworkGame = False
         End If
 
     End Sub

@@ -42,9 +42,10 @@ Public Class frmOption
     Private Sub frmOption_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ntxtOpacity.Value = OpacityValue
-            ' A missing or non-numeric port, or one outside 0 to 65000, throws here, and the empty
-            ' Catch then skips every later field.
-            ntxtPort.Value = CInt(AppConfig.GetValue("Settings", "Port"))
+            ' A missing or non-numeric port, or one outside 0 to 65000, leaves the box at its
+            ' default, so the later fields are still filled.
+            Dim StoredPort As Integer
+            If Integer.TryParse(AppConfig.GetValue("Settings", "Port"), StoredPort) AndAlso StoredPort <= ntxtPort.Maximum AndAlso StoredPort >= ntxtPort.Minimum Then ntxtPort.Value = StoredPort
             txtDefaultName.Text = AppConfig.GetValue("GamePlay", "DefaultName")
             ' Only the exact string "1" checks the box. A missing or other value unchecks it.
             If IsNumeric(AppConfig.GetValue("Settings", "AutoUpdateEnable")) AndAlso AppConfig.GetValue("Settings", "AutoUpdateEnable") = "1" Then
