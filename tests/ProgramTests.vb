@@ -19,12 +19,15 @@ Public Class ProgramTests
     Private Function StartBoard() As frmMain
         Dim wav As String = IO.Path.Combine(Folder, "silence.wav")
         Dim header() As Byte = System.Text.Encoding.ASCII.GetBytes("RIFF----WAVEfmt ")
-        Using writer As New IO.BinaryWriter(IO.File.Create(wav))
-            writer.Write(header)
-            writer.Write(16) : writer.Write(CShort(1)) : writer.Write(CShort(1)) : writer.Write(8000) : writer.Write(8000)
-            writer.Write(CShort(1)) : writer.Write(CShort(8)) : writer.Write(System.Text.Encoding.ASCII.GetBytes("data"))
-            writer.Write(400) : writer.Write(Enumerable.Repeat(CByte(128), 400).ToArray())
-        End Using
+        ' Written once: an earlier board may still be playing it.
+        If Not IO.File.Exists(wav) Then
+            Using writer As New IO.BinaryWriter(IO.File.Create(wav))
+                writer.Write(header)
+                writer.Write(16) : writer.Write(CShort(1)) : writer.Write(CShort(1)) : writer.Write(8000) : writer.Write(8000)
+                writer.Write(CShort(1)) : writer.Write(CShort(8)) : writer.Write(System.Text.Encoding.ASCII.GetBytes("data"))
+                writer.Write(400) : writer.Write(Enumerable.Repeat(CByte(128), 400).ToArray())
+            End Using
+        End If
         ModMain.MyPath = Folder
         ModMain.frmMsg = New frmMessage
         ModMain.AppConfig = New RenraTo.clsXML With {.ConfigurationFile = ConfigFile, .ErrorModeSilent = True}
@@ -148,6 +151,17 @@ Public Class ProgramTests
         host.txtPort.Controls.OfType(Of Windows.Forms.TextBox)().Single().Text = ""
         CallPrivate(host, "btnHost_Click", Nothing, EventArgs.Empty)
         Assert.Equal(1000, host.Port)
+    End Sub
+
+    <Fact>
+    Public Sub InternetHostWithNoPortSavedLeavesALocalGame()
+        IO.File.Delete(ConfigFile)
+        Dim board As frmMain = StartBoard()
+        Using AnswerDialogs(Of frmLanHost)(Nothing)
+            CallPrivate(board, "mnuFile_Host_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.False(CBool(GetMember(board, "IsNetworkGame")))
+        Assert.True(board.mnuFile_Host.Enabled)
     End Sub
 
     <Fact>

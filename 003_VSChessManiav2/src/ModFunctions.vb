@@ -72,6 +72,8 @@ Module ModFunctions
             responseMessage.Close()
         Catch ex As Exception
             MsgBox("Some error has occur when trying to set Network Game.")
+        Finally
+            If Not responseMessage Is Nothing Then responseMessage.Close()
         End Try
 
     End Sub

@@ -667,7 +667,8 @@ Public Class frmMain
         NServer = New RenraTo.clsServer
 
         NServer.IPAddr = Net.IPAddress.Parse("0.0.0.0")
-        NServer.Port = AppConfig.GetValue("Settings", "Port")
+        ' A port never saved in Options reads "FALSE", which Val turns into 0, a port the server refuses.
+        NServer.Port = Val(AppConfig.GetValue("Settings", "Port"))
 
         ' NewGame runs before StartServer so that PlayerWhite is already entered when MakeMeOnline
         ' receives it below.
