@@ -474,8 +474,9 @@ Public Class clsGameEngine
         ' A king two columns over has castled: the rook from that side's corner takes the square
         ' the king passed.
         If Board(pos.X, pos.Y).Type = enPieceType.PTKing And Abs(pos.Y - SelectedPiecePosition.Y) = 2 Then
-            Board(pos.X, (pos.Y + SelectedPiecePosition.Y) \ 2).CopyAs(Board(pos.X, If(pos.Y > SelectedPiecePosition.Y, 7, 0)))
-            Board(pos.X, If(pos.Y > SelectedPiecePosition.Y, 7, 0)).CopyAs(New clsPiece)
+            Dim RookY As Integer = If(pos.Y > SelectedPiecePosition.Y, 7, 0)
+            Board(pos.X, (pos.Y + SelectedPiecePosition.Y) \ 2).CopyAs(Board(pos.X, RookY))
+            Board(pos.X, RookY).CopyAs(New clsPiece)
         End If
 
         ' Need to Change the Move Number here coz first move will be white then black then white back Forth move
