@@ -82,7 +82,7 @@ Public Class ProgramTests
         Dim join As New frmLANJoin
         join.ntxtIP1.Value = 127
         join.ntxtIP2.Value = 0
-        join.nTxtIP3.Value = 0
+        join.ntxtIP3.Value = 0
         join.ntxtIP4.Value = 1
         join.ntxtPort.Value = server.Port
         CallPrivate(join, "btnAccept_Click", Nothing, EventArgs.Empty)

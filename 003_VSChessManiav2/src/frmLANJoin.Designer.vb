@@ -24,10 +24,10 @@ Private Sub InitializeComponent()
         Me.ntxtIP4 = New System.Windows.Forms.NumericUpDown
         Me.ntxtIP1 = New System.Windows.Forms.NumericUpDown
         Me.ntxtIP2 = New System.Windows.Forms.NumericUpDown
-        Me.nTxtIP3 = New System.Windows.Forms.NumericUpDown
+        Me.ntxtIP3 = New System.Windows.Forms.NumericUpDown
         Me.lbldot = New System.Windows.Forms.Label
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lbldot2 = New System.Windows.Forms.Label
+        Me.lbldot3 = New System.Windows.Forms.Label
         Me.lblPort = New System.Windows.Forms.Label
         Me.ntxtPort = New System.Windows.Forms.NumericUpDown
         Me.btnCancel = New System.Windows.Forms.Button
@@ -35,7 +35,7 @@ Private Sub InitializeComponent()
         CType(Me.ntxtIP4, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ntxtIP1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ntxtIP2, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nTxtIP3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ntxtIP3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ntxtPort, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -78,15 +78,15 @@ Private Sub InitializeComponent()
         Me.ntxtIP2.TabIndex = 3
         Me.ntxtIP2.Value = New Decimal(New Integer() {168, 0, 0, 0})
         '
-        'nTxtIP3
+        'ntxtIP3
         '
-        Me.nTxtIP3.Location = New System.Drawing.Point(245, 20)
-        Me.nTxtIP3.Maximum = New Decimal(New Integer() {254, 0, 0, 0})
-        Me.nTxtIP3.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.nTxtIP3.Name = "nTxtIP3"
-        Me.nTxtIP3.Size = New System.Drawing.Size(48, 20)
-        Me.nTxtIP3.TabIndex = 4
-        Me.nTxtIP3.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.ntxtIP3.Location = New System.Drawing.Point(245, 20)
+        Me.ntxtIP3.Maximum = New Decimal(New Integer() {254, 0, 0, 0})
+        Me.ntxtIP3.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.ntxtIP3.Name = "ntxtIP3"
+        Me.ntxtIP3.Size = New System.Drawing.Size(48, 20)
+        Me.ntxtIP3.TabIndex = 4
+        Me.ntxtIP3.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
         'lbldot
         '
@@ -98,25 +98,25 @@ Private Sub InitializeComponent()
         Me.lbldot.TabIndex = 5
         Me.lbldot.Text = "."
         '
-        'Label1
+        'lbldot2
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label1.Location = New System.Drawing.Point(237, 24)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(8, 16)
-        Me.Label1.TabIndex = 6
-        Me.Label1.Text = "."
+        Me.lbldot2.AutoSize = True
+        Me.lbldot2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbldot2.Location = New System.Drawing.Point(237, 24)
+        Me.lbldot2.Name = "lbldot2"
+        Me.lbldot2.Size = New System.Drawing.Size(8, 16)
+        Me.lbldot2.TabIndex = 6
+        Me.lbldot2.Text = "."
         '
-        'Label2
+        'lbldot3
         '
-        Me.Label2.AutoSize = True
-        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label2.Location = New System.Drawing.Point(292, 24)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(8, 16)
-        Me.Label2.TabIndex = 7
-        Me.Label2.Text = "."
+        Me.lbldot3.AutoSize = True
+        Me.lbldot3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbldot3.Location = New System.Drawing.Point(292, 24)
+        Me.lbldot3.Name = "lbldot3"
+        Me.lbldot3.Size = New System.Drawing.Size(8, 16)
+        Me.lbldot3.TabIndex = 7
+        Me.lbldot3.Text = "."
         '
         'lblPort
         '
@@ -163,10 +163,10 @@ Private Sub InitializeComponent()
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.ntxtPort)
         Me.Controls.Add(Me.lblPort)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lbldot3)
+        Me.Controls.Add(Me.lbldot2)
         Me.Controls.Add(Me.lbldot)
-        Me.Controls.Add(Me.nTxtIP3)
+        Me.Controls.Add(Me.ntxtIP3)
         Me.Controls.Add(Me.ntxtIP2)
         Me.Controls.Add(Me.ntxtIP1)
         Me.Controls.Add(Me.ntxtIP4)
@@ -179,21 +179,21 @@ Private Sub InitializeComponent()
         CType(Me.ntxtIP4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ntxtIP1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ntxtIP2, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nTxtIP3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ntxtIP3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ntxtPort, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
     Friend WithEvents lblIP As System.Windows.Forms.Label
     Friend WithEvents lbldot As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbldot2 As System.Windows.Forms.Label
+    Friend WithEvents lbldot3 As System.Windows.Forms.Label
     Friend WithEvents lblPort As System.Windows.Forms.Label
     Friend WithEvents ntxtPort As System.Windows.Forms.NumericUpDown
     Friend WithEvents ntxtIP4 As System.Windows.Forms.NumericUpDown
     Friend WithEvents ntxtIP1 As System.Windows.Forms.NumericUpDown
     Friend WithEvents ntxtIP2 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nTxtIP3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ntxtIP3 As System.Windows.Forms.NumericUpDown
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnAccept As System.Windows.Forms.Button
 End Class

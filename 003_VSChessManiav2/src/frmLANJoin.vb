@@ -15,7 +15,7 @@ Public Class frmLANJoin
     End Property
 #End Region
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
-        _IPAddr = ntxtIP1.Value.ToString & "." & ntxtIP2.Value.ToString & "." & nTxtIP3.Value.ToString & "." & ntxtIP4.Value.ToString
+        _IPAddr = ntxtIP1.Value.ToString & "." & ntxtIP2.Value.ToString & "." & ntxtIP3.Value.ToString & "." & ntxtIP4.Value.ToString
         _Port = CInt(ntxtPort.Value)
 
         DialogResult = DialogResult.OK

@@ -32,17 +32,17 @@ Partial Class frmMain
         Me.mnuFile_sep1 = New System.Windows.Forms.MenuItem()
         Me.mnuFile_Host = New System.Windows.Forms.MenuItem()
         Me.mnuFile_Join = New System.Windows.Forms.MenuItem()
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem()
+        Me.mnuFile_sep2 = New System.Windows.Forms.MenuItem()
         Me.mnuFile_LANHost = New System.Windows.Forms.MenuItem()
         Me.mnuFile_LANJoin = New System.Windows.Forms.MenuItem()
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem()
+        Me.mnuFile_sep3 = New System.Windows.Forms.MenuItem()
         Me.mnuFile_NetworkClose = New System.Windows.Forms.MenuItem()
         Me.mnuFile_CloseLANGame = New System.Windows.Forms.MenuItem()
         Me.mnuFile_CloseGame = New System.Windows.Forms.MenuItem()
         Me.mnuTools = New System.Windows.Forms.MenuItem()
         Me.mnuVisual = New System.Windows.Forms.MenuItem()
         Me.mnuvisual_opacity = New System.Windows.Forms.MenuItem()
-        Me.MenuItem8 = New System.Windows.Forms.MenuItem()
+        Me.mnuVisual_sep1 = New System.Windows.Forms.MenuItem()
         Me.mnuvisual_background = New System.Windows.Forms.MenuItem()
         Me.mnubackground_default = New System.Windows.Forms.MenuItem()
         Me.mnubackground_red = New System.Windows.Forms.MenuItem()
@@ -62,17 +62,17 @@ Partial Class frmMain
         Me.mnuPieceMaya = New System.Windows.Forms.MenuItem()
         Me.mnuPieceKingDom = New System.Windows.Forms.MenuItem()
         Me.mnuPieceDaldatec = New System.Windows.Forms.MenuItem()
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem()
-        Me.mnnuTheme = New System.Windows.Forms.MenuItem()
+        Me.mnuPieceLucena = New System.Windows.Forms.MenuItem()
+        Me.mnuTheme = New System.Windows.Forms.MenuItem()
         Me.mnuThemeDefault = New System.Windows.Forms.MenuItem()
         Me.mnuThemeBlackWhite = New System.Windows.Forms.MenuItem()
         Me.mnuThemeDaldatec = New System.Windows.Forms.MenuItem()
-        Me.MenuItem10 = New System.Windows.Forms.MenuItem()
+        Me.mnuTools_sep1 = New System.Windows.Forms.MenuItem()
         Me.mnuOptions = New System.Windows.Forms.MenuItem()
-        Me.MenuItem9 = New System.Windows.Forms.MenuItem()
+        Me.mnuMain_sep1 = New System.Windows.Forms.MenuItem()
         Me.mnuHelp = New System.Windows.Forms.MenuItem()
         Me.mnuAbout = New System.Windows.Forms.MenuItem()
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem()
+        Me.mnuHelp_sep1 = New System.Windows.Forms.MenuItem()
         Me.mnuMirolia = New System.Windows.Forms.MenuItem()
         Me.picCutLog = New System.Windows.Forms.PictureBox()
         Me.MayaPiece = New System.Windows.Forms.ImageList(Me.components)
@@ -136,12 +136,12 @@ Partial Class frmMain
         '
         'cntMnu_Main
         '
-        Me.cntMnu_Main.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuTools, Me.MenuItem9, Me.mnuHelp})
+        Me.cntMnu_Main.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuTools, Me.mnuMain_sep1, Me.mnuHelp})
         '
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile_New, Me.mnuFile_sep1, Me.mnuFile_Host, Me.mnuFile_Join, Me.MenuItem1, Me.mnuFile_LANHost, Me.mnuFile_LANJoin, Me.MenuItem6, Me.mnuFile_NetworkClose, Me.mnuFile_CloseLANGame, Me.mnuFile_CloseGame})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile_New, Me.mnuFile_sep1, Me.mnuFile_Host, Me.mnuFile_Join, Me.mnuFile_sep2, Me.mnuFile_LANHost, Me.mnuFile_LANJoin, Me.mnuFile_sep3, Me.mnuFile_NetworkClose, Me.mnuFile_CloseLANGame, Me.mnuFile_CloseGame})
         Me.mnuFile.Text = "&Game"
         '
         'mnuFile_New
@@ -164,10 +164,10 @@ Partial Class frmMain
         Me.mnuFile_Join.Index = 3
         Me.mnuFile_Join.Text = "Join Internet Game"
         '
-        'MenuItem1
+        'mnuFile_sep2
         '
-        Me.MenuItem1.Index = 4
-        Me.MenuItem1.Text = "-"
+        Me.mnuFile_sep2.Index = 4
+        Me.mnuFile_sep2.Text = "-"
         '
         'mnuFile_LANHost
         '
@@ -179,10 +179,10 @@ Partial Class frmMain
         Me.mnuFile_LANJoin.Index = 6
         Me.mnuFile_LANJoin.Text = "Join LAN Game"
         '
-        'MenuItem6
+        'mnuFile_sep3
         '
-        Me.MenuItem6.Index = 7
-        Me.MenuItem6.Text = "-"
+        Me.mnuFile_sep3.Index = 7
+        Me.mnuFile_sep3.Text = "-"
         '
         'mnuFile_NetworkClose
         '
@@ -204,13 +204,13 @@ Partial Class frmMain
         'mnuTools
         '
         Me.mnuTools.Index = 1
-        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuVisual, Me.MenuItem10, Me.mnuOptions})
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuVisual, Me.mnuTools_sep1, Me.mnuOptions})
         Me.mnuTools.Text = "&Tools"
         '
         'mnuVisual
         '
         Me.mnuVisual.Index = 0
-        Me.mnuVisual.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuvisual_opacity, Me.MenuItem8, Me.mnuvisual_background, Me.mnuChessBoard, Me.mnuChessPiece, Me.mnnuTheme})
+        Me.mnuVisual.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuvisual_opacity, Me.mnuVisual_sep1, Me.mnuvisual_background, Me.mnuChessBoard, Me.mnuChessPiece, Me.mnuTheme})
         Me.mnuVisual.Text = "Visualizations"
         '
         'mnuvisual_opacity
@@ -218,10 +218,10 @@ Partial Class frmMain
         Me.mnuvisual_opacity.Index = 0
         Me.mnuvisual_opacity.Text = "Opacity"
         '
-        'MenuItem8
+        'mnuVisual_sep1
         '
-        Me.MenuItem8.Index = 1
-        Me.MenuItem8.Text = "-"
+        Me.mnuVisual_sep1.Index = 1
+        Me.mnuVisual_sep1.Text = "-"
         '
         'mnuvisual_background
         '
@@ -298,7 +298,7 @@ Partial Class frmMain
         'mnuChessPiece
         '
         Me.mnuChessPiece.Index = 4
-        Me.mnuChessPiece.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPieceDefault, Me.mnuPieceMaya, Me.mnuPieceKingDom, Me.mnuPieceDaldatec, Me.MenuItem2})
+        Me.mnuChessPiece.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPieceDefault, Me.mnuPieceMaya, Me.mnuPieceKingDom, Me.mnuPieceDaldatec, Me.mnuPieceLucena})
         Me.mnuChessPiece.Text = "Chess Piece"
         '
         'mnuPieceDefault
@@ -321,16 +321,16 @@ Partial Class frmMain
         Me.mnuPieceDaldatec.Index = 3
         Me.mnuPieceDaldatec.Text = "Daldatec"
         '
-        'MenuItem2
+        'mnuPieceLucena
         '
-        Me.MenuItem2.Index = 4
-        Me.MenuItem2.Text = "Lucena"
+        Me.mnuPieceLucena.Index = 4
+        Me.mnuPieceLucena.Text = "Lucena"
         '
-        'mnnuTheme
+        'mnuTheme
         '
-        Me.mnnuTheme.Index = 5
-        Me.mnnuTheme.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuThemeDefault, Me.mnuThemeBlackWhite, Me.mnuThemeDaldatec})
-        Me.mnnuTheme.Text = "Theme"
+        Me.mnuTheme.Index = 5
+        Me.mnuTheme.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuThemeDefault, Me.mnuThemeBlackWhite, Me.mnuThemeDaldatec})
+        Me.mnuTheme.Text = "Theme"
         '
         'mnuThemeDefault
         '
@@ -347,25 +347,25 @@ Partial Class frmMain
         Me.mnuThemeDaldatec.Index = 2
         Me.mnuThemeDaldatec.Text = "Daldatec"
         '
-        'MenuItem10
+        'mnuTools_sep1
         '
-        Me.MenuItem10.Index = 1
-        Me.MenuItem10.Text = "-"
+        Me.mnuTools_sep1.Index = 1
+        Me.mnuTools_sep1.Text = "-"
         '
         'mnuOptions
         '
         Me.mnuOptions.Index = 2
         Me.mnuOptions.Text = "Options"
         '
-        'MenuItem9
+        'mnuMain_sep1
         '
-        Me.MenuItem9.Index = 2
-        Me.MenuItem9.Text = "-"
+        Me.mnuMain_sep1.Index = 2
+        Me.mnuMain_sep1.Text = "-"
         '
         'mnuHelp
         '
         Me.mnuHelp.Index = 3
-        Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAbout, Me.MenuItem3, Me.mnuMirolia})
+        Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAbout, Me.mnuHelp_sep1, Me.mnuMirolia})
         Me.mnuHelp.Text = "&Help"
         '
         'mnuAbout
@@ -373,10 +373,10 @@ Partial Class frmMain
         Me.mnuAbout.Index = 0
         Me.mnuAbout.Text = "&About ChessMania"
         '
-        'MenuItem3
+        'mnuHelp_sep1
         '
-        Me.MenuItem3.Index = 1
-        Me.MenuItem3.Text = "-"
+        Me.mnuHelp_sep1.Index = 1
+        Me.mnuHelp_sep1.Text = "-"
         '
         'mnuMirolia
         '
@@ -497,10 +497,10 @@ Partial Class frmMain
     Friend WithEvents mnuVisual As System.Windows.Forms.MenuItem
     Friend WithEvents mnuvisual_opacity As System.Windows.Forms.MenuItem
     Friend WithEvents picCutLog As System.Windows.Forms.PictureBox
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHelp_sep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_Host As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_Join As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFile_sep3 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_NetworkClose As System.Windows.Forms.MenuItem
     Friend WithEvents mnuvisual_background As System.Windows.Forms.MenuItem
     Friend WithEvents mnubackground_default As System.Windows.Forms.MenuItem
@@ -515,16 +515,16 @@ Partial Class frmMain
     Friend WithEvents mnuBoardRed As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBoardGreen As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBoardBlack As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuVisual_sep1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuMain_sep1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools_sep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOptions As System.Windows.Forms.MenuItem
     Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAbout As System.Windows.Forms.MenuItem
     Friend WithEvents mnuMirolia As System.Windows.Forms.MenuItem
     Friend WithEvents mnuGreenBrownie As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFile_sep2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_LANHost As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_LANJoin As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFile_CloseLANGame As System.Windows.Forms.MenuItem
@@ -536,9 +536,9 @@ Partial Class frmMain
     Friend WithEvents kingdom As System.Windows.Forms.ImageList
     Friend WithEvents mnuPieceKingDom As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPieceDaldatec As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPieceLucena As System.Windows.Forms.MenuItem
     Friend WithEvents Lucena As System.Windows.Forms.ImageList
-    Friend WithEvents mnnuTheme As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTheme As System.Windows.Forms.MenuItem
     Friend WithEvents mnuThemeDefault As System.Windows.Forms.MenuItem
     Friend WithEvents mnuThemeBlackWhite As System.Windows.Forms.MenuItem
     Friend WithEvents mnuThemeDaldatec As System.Windows.Forms.MenuItem

@@ -538,7 +538,7 @@ Public Class frmMain
         SaveSettings()
         EndApplication()
     End Sub
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMirolia.Click
+    Private Sub mnuMirolia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMirolia.Click
         ' Mono's shell execute does not hand a link on to the desktop, so on Linux xdg-open is named.
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             System.Diagnostics.Process.Start("xdg-open", "http://www.chessmaker.example")
@@ -1067,7 +1067,7 @@ Public Class frmMain
         PicMainBoard.Refresh()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub mnuPieceLucena_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPieceLucena.Click
         CurrentPieceGraphics = "Lucena"
         PicMainBoard.Refresh()
     End Sub

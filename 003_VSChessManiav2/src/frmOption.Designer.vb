@@ -17,7 +17,7 @@ Partial Class frmOption
     Private Sub InitializeComponent()
         Me.tbControl = New System.Windows.Forms.TabControl()
         Me.tabGeneral = New System.Windows.Forms.TabPage()
-        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lblOpacityPercent = New System.Windows.Forms.Label()
         Me.ntxtOpacity = New System.Windows.Forms.NumericUpDown()
         Me.lblOpacity = New System.Windows.Forms.Label()
         Me.txtDefaultName = New System.Windows.Forms.TextBox()
@@ -57,7 +57,7 @@ Partial Class frmOption
         '
         'tabGeneral
         '
-        Me.tabGeneral.Controls.Add(Me.Label1)
+        Me.tabGeneral.Controls.Add(Me.lblOpacityPercent)
         Me.tabGeneral.Controls.Add(Me.ntxtOpacity)
         Me.tabGeneral.Controls.Add(Me.lblOpacity)
         Me.tabGeneral.Controls.Add(Me.txtDefaultName)
@@ -72,14 +72,14 @@ Partial Class frmOption
         Me.tabGeneral.Text = "General"
         Me.tabGeneral.UseVisualStyleBackColor = True
         '
-        'Label1
+        'lblOpacityPercent
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(208, 116)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(15, 13)
-        Me.Label1.TabIndex = 8
-        Me.Label1.Text = "%"
+        Me.lblOpacityPercent.AutoSize = True
+        Me.lblOpacityPercent.Location = New System.Drawing.Point(208, 116)
+        Me.lblOpacityPercent.Name = "lblOpacityPercent"
+        Me.lblOpacityPercent.Size = New System.Drawing.Size(15, 13)
+        Me.lblOpacityPercent.TabIndex = 8
+        Me.lblOpacityPercent.Text = "%"
         '
         'ntxtOpacity
         '
@@ -302,5 +302,5 @@ Partial Class frmOption
     Friend WithEvents btnSoundCut As System.Windows.Forms.Button
     Friend WithEvents lblSoundCut As System.Windows.Forms.Label
     Friend WithEvents odSound As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblOpacityPercent As System.Windows.Forms.Label
 End Class
