@@ -220,7 +220,7 @@ Public Class clsGameEngine
 
         Dim i, J As Integer
 
-        Dim KingPos As clsPosition = New clsPosition(GetKingPosition(tmpBoard, Checkfor))
+        Dim KingPos As clsPosition = GetKingPosition(tmpBoard, Checkfor)
 
         For i = 0 To 7
             For J = 0 To 7
@@ -281,9 +281,7 @@ Public Class clsGameEngine
     ''' Returns a new object, so changing the result does not change the board cell.
     ''' </summary>
     Private Function ReadPieceonBoard(ByVal Pos As clsPosition) As clsPiece
-        Dim ReturnPiece As clsPiece = New clsPiece(Board(Pos.X, Pos.Y))
-
-        Return ReturnPiece
+        Return New clsPiece(Board(Pos.X, Pos.Y))
     End Function
 
     ''' <summary>
@@ -294,10 +292,10 @@ Public Class clsGameEngine
 
         Log.Write("MakePieceSelected :: Will Select the Piece now at Pos x::" & pos.X & " Y::" & pos.Y)
 
-        t_SelectedPiece.CopyAs(New clsPiece(ReadPieceonBoard(pos)))
-        t_SelectedPiecePosition.CopyAs(New clsPosition(pos))
+        t_SelectedPiece.CopyAs(ReadPieceonBoard(pos))
+        t_SelectedPiecePosition.CopyAs(pos)
         t_IsSelected = True
-        Log.Write("Piece is now Marked Selected. Selected Piece is : " & vbCrLf & CType(t_SelectedPiece.Type, enPieceType).ToString & " " & t_SelectedPiecePosition.X & " " & t_SelectedPiecePosition.Y)
+        Log.Write("Piece is now Marked Selected. Selected Piece is : " & vbCrLf & t_SelectedPiece.Type.ToString & " " & t_SelectedPiecePosition.X & " " & t_SelectedPiecePosition.Y)
     End Sub
 
     Private Sub UnselectPiece(ByVal Pos As clsPosition)
@@ -307,7 +305,7 @@ Public Class clsGameEngine
         t_SelectedPiecePosition.CopyAs(New clsPosition)
         t_IsSelected = False
 
-        Log.Write("Piece at position after deselection :: " & CType(ReadPieceonBoard(Pos).Type, enPieceType).ToString)
+        Log.Write("Piece at position after deselection :: " & ReadPieceonBoard(Pos).Type.ToString)
 
     End Sub
 
@@ -488,9 +486,8 @@ Public Class clsGameEngine
         RaiseEvent MoveCommited(tmpMove)
         If cut IsNot Nothing Then RaiseEvent PieceCut(cut)
 
-        Dim tmpPiece As New clsPiece       ' Delete old && blanck 
-
-        Board(SelectedPiecePosition.X, SelectedPiecePosition.Y).CopyAs(tmpPiece)
+        ' Delete old && blanck 
+        Board(SelectedPiecePosition.X, SelectedPiecePosition.Y).CopyAs(New clsPiece)
         Call Me.UnselectPiece(pos)
 
     End Function
@@ -511,7 +508,7 @@ Public Class clsGameEngine
 
                         ToPromotePiece.CopyAs(Board(i, J))
                         ToPromotePosition.CopyAs(New clsPosition(i, J))
-                        RaiseEvent PawnPromoted(CType(Board(i, J).Color, enPieceColor).ToString)
+                        RaiseEvent PawnPromoted(Board(i, J).Color.ToString)
 
 
                         Return True
@@ -519,7 +516,7 @@ Public Class clsGameEngine
                         ' Black Pawn Promotion Time
                         ToPromotePiece.CopyAs(Board(i, J))
                         ToPromotePosition.CopyAs(New clsPosition(i, J))
-                        RaiseEvent PawnPromoted(CType(Board(i, J).Color, enPieceColor).ToString)
+                        RaiseEvent PawnPromoted(Board(i, J).Color.ToString)
 
 
                         Return True
@@ -1106,7 +1103,7 @@ Public Class clsGameEngine
                 ' the clsPiece objects with Board. IsKingCheck only reads it, and
                 ' Piece_Move_Validation works on its own copy.
                 If Me.IsKingCheck(CType(Board.Clone, clsPiece(,)), Me.CurrentMove) Then
-                    RaiseEvent KingChecked(CType(Me.CurrentMove, enPieceColor).ToString)
+                    RaiseEvent KingChecked(Me.CurrentMove.ToString)
 
                     ''''''' Setting the Flag for King Cheched ''''''
                     If (CurrentMove = enPieceColor.PCBlack) Then
