@@ -1,9 +1,6 @@
 Option Strict On
 Option Explicit On 
 
-Imports RenraTo
-Imports RenraTo.clsLog
-
 Module ModFunctions
 
     Private tmpboard As VSChessEngine.clsGameEngine
@@ -51,13 +48,12 @@ Module ModFunctions
     ''' and the configured port. Any failure shows one message box and returns.
     ''' </summary>
     Public Sub MakeMeOnline(ByVal Name As String)
-        Dim strMyName As String
+        Dim strResponse As String
         Dim requestMessage As System.Net.HttpWebRequest
         Dim responseMessage As System.Net.HttpWebResponse
         Dim objStrmReader As System.IO.StreamReader
         Dim objResStream As System.IO.Stream
         Try
-            Dim log As New clsLog("Web Request", "1")
             ' Refreshes ChessVersion so the query carries the engine version.
             DeclareParameters()
             Dim weblink As String
@@ -67,8 +63,7 @@ Module ModFunctions
             responseMessage = CType(requestMessage.GetResponse(), System.Net.HttpWebResponse)
             objResStream = responseMessage.GetResponseStream()
             objStrmReader = New System.IO.StreamReader(objResStream)
-            strMyName = ""
-            strMyName = (objStrmReader.ReadToEnd())
+            strResponse = objStrmReader.ReadToEnd()
             responseMessage.Close()
         Catch ex As Exception
             MsgBox("Some error has occur when trying to set Network Game.")

@@ -88,39 +88,37 @@ Module ModMain
             resStream = response.GetResponseStream()
             Dim strReader As System.IO.StreamReader
             strReader = New System.IO.StreamReader(resStream)
-            Dim strMyName As String
-            Dim tmp As Integer
-            strMyName = ""
-            tmp = 0
+            Dim strOnlineVersion As String
+            strOnlineVersion = ""
             ' Keeps only the last line of the response. An empty response leaves "".
             Do While (strReader.Peek > -1)
-                strMyName = strReader.ReadLine()
+                strOnlineVersion = strReader.ReadLine()
             Loop
             Dim strVersion As String
-            Dim temp4() As String
+            Dim OnlineParts() As String
             Dim VersionCheckReturn As Integer = 0
-            temp4 = Split(strMyName, ".")
+            OnlineParts = Split(strOnlineVersion, ".")
             ' Only a three-part version such as 2.1.5 is compared. Anything else counts as
             ' undetectable.
-            If temp4.GetLength(0) = 3 Then
+            If OnlineParts.GetLength(0) = 3 Then
                 strVersion = System.Windows.Forms.Application.ProductVersion
-                Dim temp3() As String
-                temp3 = Split(strVersion, ".")
+                Dim LocalParts() As String
+                LocalParts = Split(strVersion, ".")
                 ' Major part first, then minor, then the third part. An equal third part counts as
                 ' up to date.
-                If temp3(0) = temp4(0) Then
-                    If temp3(1) = temp4(1) Then
-                        If Val(temp3(2)) >= Val(temp4(2)) Then
+                If LocalParts(0) = OnlineParts(0) Then
+                    If LocalParts(1) = OnlineParts(1) Then
+                        If Val(LocalParts(2)) >= Val(OnlineParts(2)) Then
                             VersionCheckReturn = 1
                         Else
                             VersionCheckReturn = -1
                         End If
-                    ElseIf Val(temp3(1)) > Val(temp4(1)) Then
+                    ElseIf Val(LocalParts(1)) > Val(OnlineParts(1)) Then
                         VersionCheckReturn = 1
                     Else
                         VersionCheckReturn = -1
                     End If
-                ElseIf Val(temp3(0)) > Val(temp4(0)) Then
+                ElseIf Val(LocalParts(0)) > Val(OnlineParts(0)) Then
                     VersionCheckReturn = 1
                 Else
                     VersionCheckReturn = -1

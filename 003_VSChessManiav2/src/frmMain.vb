@@ -358,7 +358,7 @@ Public Class frmMain
 
     Private Sub BoardEngine_MoveCommited(ByVal movedata As String) Handles BoardEngine.MoveCommited
 
-        Dim itx(), mymovedata As String
+        Dim squares(), mymovedata As String
 
         Try
             ' Stopping first lets the new sound cut off one that is still playing. Any failure,
@@ -372,17 +372,17 @@ Public Class frmMain
 
         ' movedata holds two digit pairs, row then column, such as "14-34". ToNotation turns that
         ' into "d2-d4".
-        itx = movedata.Split("-")
+        squares = movedata.Split("-")
 
-        mymovedata = ToNotation(New clsPosition(CInt(Mid(itx(0), 1, 1)), CInt(Mid(itx(0), 2, 1))))
-        mymovedata = mymovedata & "-" & ToNotation(New clsPosition(CInt(Mid(itx(1), 1, 1)), CInt(Mid(itx(1), 2, 1))))
+        mymovedata = ToNotation(New clsPosition(CInt(Mid(squares(0), 1, 1)), CInt(Mid(squares(0), 2, 1))))
+        mymovedata = mymovedata & "-" & ToNotation(New clsPosition(CInt(Mid(squares(1), 1, 1)), CInt(Mid(squares(1), 2, 1))))
 
         ' When MoveOf reads White, the move goes into the Black column of the last row. Otherwise
         ' a new row is started with the move in the White column. The White branch needs at least
         ' one row already in the list.
-        If BoardEngine.MoveOf.ToString = "PCWhite" Then
+        If BoardEngine.MoveOf = enPieceColor.PCWhite Then
             lstMove.Items(lstMove.Items.Count - 1).SubItems.Add(mymovedata)
-        ElseIf BoardEngine.MoveOf.ToString = "PCBlack" Then
+        ElseIf BoardEngine.MoveOf = enPieceColor.PCBlack Then
             lstMove.Items.Add(mymovedata)
         End If
         picCutLog.Refresh()
@@ -584,16 +584,16 @@ Public Class frmMain
 #Region " Network Enable Functions "
 
     Private Sub DataRecieved(ByVal data As String)
-        Dim itx(), MsgType As String
+        Dim fields(), MsgType As String
 
         ' Messages have the form "<type>|<payload>". VB Select does not fall through, so a
         ' Connecting message does nothing.
-        itx = data.Split("|")
-        MsgType = itx(0)
+        fields = data.Split("|")
+        MsgType = fields(0)
 
         Select Case MsgType
             Case enNetworkMessage.Move
-                MakeMove(itx(1))
+                MakeMove(fields(1))
             Case enNetworkMessage.Connecting
             Case enNetworkMessage.Disconnecting
 
@@ -614,22 +614,22 @@ Public Class frmMain
     Private Sub MakeMove(ByVal data As String)
         Dim OldPos As New clsPosition
         Dim NewPos As clsPosition
-        Dim itx() As String
+        Dim squares() As String
 
-        itx = data.Split("-")
+        squares = data.Split("-")
 
         ' The digit is the 1-based rank, so subtracting 1 gives the row X. ConvertStringtoInt counts
         ' a as 0 while ToNotation writes h for column 0, so the column Y is 7 less that number.
-        OldPos.X = CInt(Mid(itx(0), 2, 1)) - 1
-        OldPos.Y = 7 - ConvertStringtoInt(Mid(itx(0), 1, 1))
+        OldPos.X = CInt(Mid(squares(0), 2, 1)) - 1
+        OldPos.Y = 7 - ConvertStringtoInt(Mid(squares(0), 1, 1))
 
         If BoardEngine.MakeMove(OldPos) Then
             PicMainBoard.Refresh()
         End If
 
         NewPos = New clsPosition
-        NewPos.X = CInt(Mid(itx(1), 2, 1)) - 1
-        NewPos.Y = 7 - ConvertStringtoInt(Mid(itx(1), 1, 1))
+        NewPos.X = CInt(Mid(squares(1), 2, 1)) - 1
+        NewPos.Y = 7 - ConvertStringtoInt(Mid(squares(1), 1, 1))
 
         If BoardEngine.MakeMove(NewPos) Then
             PicMainBoard.Refresh()
@@ -637,18 +637,13 @@ Public Class frmMain
     End Sub
 
     Private Sub NServer_DataRecieved(ByVal Data As String) Handles NServer.DataRecieved
-        Dim inputdata As String
-
-        inputdata = NServer.GetInput()
         ' Raised on the listener thread; the form is only touched from its own thread.
-        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), inputdata)
+        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), NServer.GetInput())
 
     End Sub
 
     Private Sub NClient_DataRecieve(ByVal Data As String) Handles NClient.DataRecieve
-        Dim inputdata As String
-        inputdata = NClient.GetInput()
-        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), inputdata)
+        BeginInvoke(New Action(Of String)(AddressOf DataRecieved), NClient.GetInput())
     End Sub
 
     Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
