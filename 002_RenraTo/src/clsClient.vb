@@ -85,7 +85,6 @@ Public Class clsClient
                 ' Raised on the listener thread, not the caller's thread.
                 RaiseEvent DataRecieve(data)
 
-                data = data.ToUpper()
 
 
                 ns.Flush()

@@ -134,7 +134,6 @@ Public Class clsServer
                 RaiseEvent DataRecieved(data)
 
 
-                data = data.ToUpper()
                 ns.Flush()
 
                 Try
