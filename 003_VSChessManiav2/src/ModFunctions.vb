@@ -64,7 +64,6 @@ Module ModFunctions
             objResStream = responseMessage.GetResponseStream()
             objStrmReader = New System.IO.StreamReader(objResStream)
             strResponse = objStrmReader.ReadToEnd()
-            responseMessage.Close()
         Catch ex As Exception
             MsgBox("Some error has occur when trying to set Network Game.")
         Finally
